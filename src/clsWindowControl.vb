@@ -12,7 +12,7 @@ Public Class clsWindowControl
     ''' <summary>
     ''' ANSI variants, so titles pass through the system code page.
     ''' </summary>
-    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
+    Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
     Public Declare Function EnumWindows Lib "user32" (ByVal x As CallBack, ByVal y As Integer) As Integer
     Public Declare Function GetWindowText Lib "user32" Alias "GetWindowTextA" (ByVal hwnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
     Public Delegate Function CallBack(ByVal hwnd As Integer, ByVal lParam As Integer) As Boolean

@@ -80,17 +80,12 @@ Public Class frmMain
         Dim AlsP As String
         Dim Path As String
         Dim command As String
-        Dim dest() As String
 
         SOF2Path = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\Activision\Soldier of Fortune II - Double Helix", "InstallPath")
         Path = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Opt-Command")
         command = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Command Line")
         Altyn = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Yes-No")
         AlsP = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Location")
-
-        ' Only the upper bound of this split is used. For example, "C:\Games\SoF2MP.exe"
-        ' splits into three parts, so the number passed on is 2.
-        dest = Split(AlsP, "\")
 
         ' Both settings are read as the strings "0" or "1". Any other value, including a
         ' missing entry, launches nothing.
@@ -108,9 +103,9 @@ Public Class frmMain
             Case "1"
                 Select Case Path
                     Case "0"
-                        OpenFile.ExecuteFile(AlsP, CStr(UBound(dest)))
+                        OpenFile.ExecuteFile(AlsP, IO.Path.GetDirectoryName(AlsP))
                     Case "1"
-                        OpenFile.ExecuteFile(AlsP, CStr(UBound(dest)), command)
+                        OpenFile.ExecuteFile(AlsP, IO.Path.GetDirectoryName(AlsP), command)
                     Case Else
                         Return
                 End Select
@@ -123,7 +118,6 @@ Public Class frmMain
         On Error Resume Next
 
         Dim PathVentrilo As String
-        Dim dest() As String
 
         PathVentrilo = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Ventrilo Path")
 
@@ -131,8 +125,7 @@ Public Class frmMain
         If PathVentrilo = "" Then
             MsgBox("Please Set Path To Ventrilo In The Settings Form First.", vbOKOnly Or vbInformation, "SOF2 Minimizer - Missing Path")
         Else
-            dest = Split(PathVentrilo, "\")
-            OpenFile.ExecuteFile(PathVentrilo, CStr(UBound(dest)))
+            OpenFile.ExecuteFile(PathVentrilo, IO.Path.GetDirectoryName(PathVentrilo))
         End If
     End Sub
 

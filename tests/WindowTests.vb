@@ -1,0 +1,75 @@
+''' <summary>Maximize and Minimize from the tray menu, and the hotkeys.</summary>
+Public Class WindowTests
+    Implements IDisposable
+
+    Private ReadOnly Program As frmMain
+    Private ReadOnly Windows As New List(Of Form)
+
+    Public Sub New()
+        ClearRegistry()
+        Program = StartProgram()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Windows.ForEach(Sub(w) w.Dispose())
+        Program.Dispose()
+    End Sub
+
+    Private Function Window(ByVal Title As String) As Form
+        Windows.Add(OpenWindow(Title))
+        Return Windows.Last()
+    End Function
+
+    <Fact>
+    Public Sub MenuMaximizesAndMinimizesTheVentriloWindowOnly()
+        Window("Ventrilo - Server")
+        Window("Other")
+        Dim Other As String = WindowInfo("Other")
+
+        Program.mnuMaximize.PerformClick()
+        Assert.True(IsFullScreen("Ventrilo - Server"))
+
+        Program.mnuMinimize.PerformClick()
+        Assert.Contains("IsUnMapped", WindowInfo("Ventrilo - Server"))
+        Assert.Equal(Other, WindowInfo("Other"))
+    End Sub
+
+    <Fact>
+    Public Sub HotkeysMinimizeAndMaximizeTheGameWindow()
+        Save("Minimize Shortcut", "Ctrl + Z")
+        Save("Maximize Shortcut", "Shift + Z")
+        Window("SoF2 MP")
+
+        HoldKeys("ctrl+z")
+        Assert.Contains("IsUnMapped", WindowInfo("SoF2 MP"))
+        HoldKeys("z")
+        HoldKeys("ctrl")
+        Assert.Contains("IsUnMapped", WindowInfo("SoF2 MP"))
+
+        HoldKeys("shift+z")
+        Assert.True(IsFullScreen("SoF2 MP"))
+    End Sub
+
+    <Fact>
+    Public Sub FindKeyNeedsTheSavedModifierAndLetterBothHeld()
+        Assert.False(clsCheckKeyPress.FindKey("Minimize"))
+        Save("Minimize Shortcut", "Ctrl + Q")
+        Save("Maximize Shortcut", "Shift + Q")
+
+        Dim Held As New Dictionary(Of String, Boolean())
+        For Each Keys As String In {"ctrl+q", "shift+q", "q", "ctrl", "shift", "ctrl+w"}
+            Run("xdotool", "keydown " & Keys)
+            Try
+                Held(Keys) = {clsCheckKeyPress.FindKey("Minimize"), clsCheckKeyPress.FindKey("Maximize")}
+            Finally
+                Run("xdotool", "keyup " & Keys)
+            End Try
+        Next
+        Assert.Equal({True, False}, Held("ctrl+q"))
+        Assert.Equal({False, True}, Held("shift+q"))
+        Assert.Equal({False, False}, Held("q"))
+        Assert.Equal({False, False}, Held("ctrl"))
+        Assert.Equal({False, False}, Held("shift"))
+        Assert.Equal({False, False}, Held("ctrl+w"))
+    End Sub
+End Class
