@@ -206,7 +206,5 @@ Public Class frmMain
             On Error Resume Next
             WinControl.WindowControl(Window, SW_MAXIMIZE)
         End If
-
-        Application.DoEvents()
     End Sub
 End Class

@@ -81,13 +81,23 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub ExitClosesTheProgramAndItsTrayIcon()
+    Public Sub ExitEndsTheProgramAndItsTrayIconEvenDuringTheHotkeyTick()
         Dim IconGone As Boolean = False
-        AddHandler Program.SystemTrayIcon.Disposed, Sub() IconGone = True
-
-        Program.mnuExit.PerformClick()
-        Pump(50)
-        Assert.True(Program.IsDisposed)
+        Dim Running As New Threading.Thread(
+            Sub()
+                Dim Main As New frmMain
+                AddHandler Main.SystemTrayIcon.Disposed, Sub() IconGone = True
+                ' Exit is clicked while the hotkey timer's tick runs, as it often is.
+                Dim Click As New Timer With {.Interval = 300, .Enabled = True}
+                AddHandler Click.Tick, Sub()
+                                           Click.Stop()
+                                           Main.BeginInvoke(New MethodInvoker(AddressOf Main.mnuExit.PerformClick))
+                                           GetType(Timer).GetMethod("OnTick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Main.KeyCheck, New Object() {EventArgs.Empty})
+                                       End Sub
+                Application.Run(Main)
+            End Sub) With {.IsBackground = True}
+        Running.Start()
+        Assert.True(Running.Join(10000))
         Assert.True(IconGone)
     End Sub
 End Class

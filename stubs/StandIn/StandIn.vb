@@ -16,7 +16,8 @@ Module StandIn
         Dim Report As String = "Arguments: " & Join(Args, " ") & vbNewLine & "Working folder: " & Environment.CurrentDirectory
         Console.WriteLine(Report)
         Dim Window As New Form
-        Window.Text = If(IO.Path.GetFileNameWithoutExtension(Application.ExecutablePath) = "SoF2MP", "SoF2 MP", "Ventrilo")
+        ' The game is started as InstallPath & "\SoF2MP.exe", so its path may end in a backslash part.
+        Window.Text = If(Application.ExecutablePath.EndsWith("SoF2MP.exe"), "SoF2 MP", "Ventrilo")
         Window.Controls.Add(New Label With {.Text = Report, .Dock = DockStyle.Fill})
         Application.Run(Window)
     End Sub
