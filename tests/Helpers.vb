@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports Microsoft.Win32
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -36,6 +37,11 @@ Module Helpers
         Return Program
     End Function
 
+    ''' <summary>Calls the control's protected On... method, as its own message would.</summary>
+    Sub Raise(ByVal Target As Object, ByVal Handler As String, ByVal Args As EventArgs)
+        Target.GetType().GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Target, New Object() {Args})
+    End Sub
+
     Sub Pump(ByVal Milliseconds As Integer)
         Dim Until As Date = Now.AddMilliseconds(Milliseconds)
         Do
@@ -49,12 +55,11 @@ Module Helpers
     End Function
 
     ''' <summary>A window of this process with the given title, shown on the display.</summary>
-    Function OpenWindow(ByVal Title As String) As Form
+    Sub OpenWindow(ByVal Title As String)
         Dim Window As New Form With {.Text = Title, .StartPosition = FormStartPosition.Manual, .Bounds = New Rectangle(50, 50, 300, 200)}
         Window.Show()
         Pump(200)
-        Return Window
-    End Function
+    End Sub
 
     Function Run(ByVal Program As String, ByVal Arguments As String) As String
         Dim Info As New ProcessStartInfo(Program, Arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
@@ -134,3 +139,22 @@ Module Helpers
         Return Found
     End Function
 End Module
+
+''' <summary>A test with an empty registry and the program started; closes what it opened.</summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Protected ReadOnly Program As frmMain
+
+    Protected Sub New()
+        ClearRegistry()
+        Program = StartProgram()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            Open.Dispose()
+        Next
+        Program.Dispose()
+    End Sub
+End Class

@@ -2,18 +2,7 @@ Imports Microsoft.Win32
 
 ''' <summary>Launch SOF 2 and Launch Ventrilo from the tray menu, with the program stand-in.</summary>
 Public Class LaunchTests
-    Implements IDisposable
-
-    Private ReadOnly Program As frmMain
-
-    Public Sub New()
-        ClearRegistry()
-        Program = StartProgram()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Program.Dispose()
-    End Sub
+    Inherits ProgramTest
 
     <Theory>
     <InlineData("0", "0", "SoF2MP.exe", "")>

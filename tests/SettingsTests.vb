@@ -2,13 +2,11 @@ Imports Microsoft.Win32
 
 ''' <summary>The Settings dialog, opened from the tray menu.</summary>
 Public Class SettingsTests
-    Implements IDisposable
+    Inherits ProgramTest
 
-    Private ReadOnly Program As frmMain
     Private ReadOnly Settings As frmSettings
 
     Public Sub New()
-        ClearRegistry()
         Save("Opt-Command", "1")
         Save("Command Line", "+set name tester")
         Save("Alt-Yes-No", "0")
@@ -16,14 +14,8 @@ Public Class SettingsTests
         Save("Ventrilo Path", "/games/Ventrilo.exe")
         Save("Maximize Shortcut", "Shift + Z")
         Save("Minimize Shortcut", "Ctrl + Z")
-        Program = StartProgram()
         Program.mnuSettings.PerformClick()
         Settings = OpenForm(Of frmSettings)().Single()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Settings.Dispose()
-        Program.Dispose()
     End Sub
 
     <Fact>

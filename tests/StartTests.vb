@@ -1,26 +1,6 @@
-Imports System.Reflection
-
 ''' <summary>The start, the tray menu, About and Exit.</summary>
 Public Class StartTests
-    Implements IDisposable
-
-    Private ReadOnly Program As frmMain
-
-    Public Sub New()
-        ClearRegistry()
-        Program = StartProgram()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each Open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            Open.Dispose()
-        Next
-        Program.Dispose()
-    End Sub
-
-    Private Shared Sub Raise(ByVal Item As MenuItem, ByVal Handler As String, ByVal Args As EventArgs)
-        GetType(MenuItem).GetMethod(Handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Item, New Object() {Args})
-    End Sub
+    Inherits ProgramTest
 
     ''' <summary>Draws the item as the menu does and counts its dark pixels right of x = 120.</summary>
     Private Shared Function ShortcutInk(ByVal Item As MenuItem) As Integer
@@ -92,7 +72,7 @@ Public Class StartTests
                 AddHandler Click.Tick, Sub()
                                            Click.Stop()
                                            Main.BeginInvoke(New MethodInvoker(AddressOf Main.mnuExit.PerformClick))
-                                           GetType(Timer).GetMethod("OnTick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Main.KeyCheck, New Object() {EventArgs.Empty})
+                                           Raise(Main.KeyCheck, "OnTick", EventArgs.Empty)
                                        End Sub
                 Application.Run(Main)
             End Sub) With {.IsBackground = True}

@@ -1,29 +1,11 @@
 ''' <summary>Maximize and Minimize from the tray menu, and the hotkeys.</summary>
 Public Class WindowTests
-    Implements IDisposable
-
-    Private ReadOnly Program As frmMain
-    Private ReadOnly Windows As New List(Of Form)
-
-    Public Sub New()
-        ClearRegistry()
-        Program = StartProgram()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Windows.ForEach(Sub(w) w.Dispose())
-        Program.Dispose()
-    End Sub
-
-    Private Function Window(ByVal Title As String) As Form
-        Windows.Add(OpenWindow(Title))
-        Return Windows.Last()
-    End Function
+    Inherits ProgramTest
 
     <Fact>
     Public Sub MenuMaximizesAndMinimizesTheVentriloWindowOnly()
-        Window("Ventrilo - Server")
-        Window("Other")
+        OpenWindow("Ventrilo - Server")
+        OpenWindow("Other")
         Dim Other As String = WindowInfo("Other")
 
         Program.mnuMaximize.PerformClick()
@@ -38,7 +20,7 @@ Public Class WindowTests
     Public Sub HotkeysMinimizeAndMaximizeTheGameWindow()
         Save("Minimize Shortcut", "Ctrl + Z")
         Save("Maximize Shortcut", "Shift + Z")
-        Window("SoF2 MP")
+        OpenWindow("SoF2 MP")
 
         HoldKeys("ctrl+z")
         Assert.Contains("IsUnMapped", WindowInfo("SoF2 MP"))
