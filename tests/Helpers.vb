@@ -9,6 +9,7 @@ Imports Microsoft.Win32
 ''' </summary>
 Module Helpers
     Public Const Options As String = "SOFTWARE\SOF2 Minimizer\Options"
+    Public Const Game As String = "SOFTWARE\Activision\Soldier of Fortune II - Double Helix"
 
     Sub New()
         ' Mono keeps HKEY_LOCAL_MACHINE in this folder; a fresh one a run, so nothing saved leaks in.
@@ -81,11 +82,11 @@ Module Helpers
         Return Info.Contains("IsViewable") AndAlso Info.Contains("Width: " & Screen.Width & vbLf) AndAlso Info.Contains("Height: " & Screen.Height & vbLf)
     End Function
 
-    ''' <summary>Holds the keys (xdotool names) down on the display while the program's timer runs.</summary>
-    Sub HoldKeys(ByVal Keys As String)
+    ''' <summary>Holds the keys (xdotool names) down on the display while the action runs.</summary>
+    Sub HoldKeys(ByVal Keys As String, ByVal Action As Action)
         Run("xdotool", "keydown " & Keys)
         Try
-            Pump(300)
+            Action()
         Finally
             Run("xdotool", "keyup " & Keys)
         End Try

@@ -11,7 +11,7 @@ Public Class LaunchTests
     <InlineData("1", "1", "alt.exe", "+set name tester")>
     Public Sub LaunchSOFStartsTheGameOrTheAlternativeInItsFolder(ByVal Alternative As String, ByVal WithCommand As String, ByVal FileName As String, ByVal Arguments As String)
         Dim Folder As String = StandIn(FileName)
-        Registry.LocalMachine.CreateSubKey("SOFTWARE\Activision\Soldier of Fortune II - Double Helix").SetValue("InstallPath", Folder)
+        Registry.LocalMachine.CreateSubKey(Game).SetValue("InstallPath", Folder)
         Save("Alt-Yes-No", Alternative)
         Save("Alt-Location", IO.Path.Combine(Folder, FileName))
         Save("Opt-Command", WithCommand)
@@ -33,7 +33,7 @@ Public Class LaunchTests
     <Fact>
     Public Sub OtherSavedValuesStartNothing()
         Dim Folder As String = StandIn("SoF2MP.exe")
-        Registry.LocalMachine.CreateSubKey("SOFTWARE\Activision\Soldier of Fortune II - Double Helix").SetValue("InstallPath", Folder)
+        Registry.LocalMachine.CreateSubKey(Game).SetValue("InstallPath", Folder)
         Save("Alt-Location", IO.Path.Combine(Folder, "SoF2MP.exe"))
         For Each Values As String() In {({"2", "0"}), ({"0", "2"}), ({"1", "2"}), ({"", "1"})}
             Save("Alt-Yes-No", Values(0))

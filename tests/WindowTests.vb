@@ -22,13 +22,13 @@ Public Class WindowTests
         Save("Maximize Shortcut", "Shift + Z")
         OpenWindow("SoF2 MP")
 
-        HoldKeys("ctrl+z")
+        HoldKeys("ctrl+z", Sub() Pump(300))
         Assert.Contains("IsUnMapped", WindowInfo("SoF2 MP"))
-        HoldKeys("z")
-        HoldKeys("ctrl")
+        HoldKeys("z", Sub() Pump(300))
+        HoldKeys("ctrl", Sub() Pump(300))
         Assert.Contains("IsUnMapped", WindowInfo("SoF2 MP"))
 
-        HoldKeys("shift+z")
+        HoldKeys("shift+z", Sub() Pump(300))
         Assert.True(IsFullScreen("SoF2 MP"))
     End Sub
 
@@ -40,12 +40,7 @@ Public Class WindowTests
 
         Dim Held As New Dictionary(Of String, Boolean())
         For Each Keys As String In {"ctrl+q", "shift+q", "q", "ctrl", "shift", "ctrl+w"}
-            Run("xdotool", "keydown " & Keys)
-            Try
-                Held(Keys) = {clsCheckKeyPress.FindKey("Minimize"), clsCheckKeyPress.FindKey("Maximize")}
-            Finally
-                Run("xdotool", "keyup " & Keys)
-            End Try
+            HoldKeys(Keys, Sub() Held(Keys) = {clsCheckKeyPress.FindKey("Minimize"), clsCheckKeyPress.FindKey("Maximize")})
         Next
         Assert.Equal({True, False}, Held("ctrl+q"))
         Assert.Equal({False, True}, Held("shift+q"))

@@ -32,22 +32,31 @@ static char *window_name(Display *dpy, Window w)
     return name;
 }
 
+/* The top-level windows (the root window's children), or NULL; free them with XFree. */
+static Window *top_windows(Display *dpy, unsigned int *count)
+{
+    Window root, parent, *children = NULL;
+    *count = 0;
+    if (dpy && !XQueryTree(dpy, DefaultRootWindow(dpy), &root, &parent, &children, count)) {
+        children = NULL;
+        *count = 0;
+    }
+    return children;
+}
+
 int EnumWindows(WNDENUMPROC callback, int lParam)
 {
-    Display *dpy = display();
-    Window root, parent, *children = NULL;
     unsigned int count, i;
-    if (!dpy || !XQueryTree(dpy, DefaultRootWindow(dpy), &root, &parent, &children, &count)) {
-        return 0;
-    }
+    Window *children = top_windows(display(), &count);
     for (i = 0; i < count; i++) {
         if (!callback((int)children[i], lParam)) {
             break;
         }
     }
-    if (children) {
-        XFree(children);
+    if (!children) {
+        return 0;
     }
+    XFree(children);
     return 1;
 }
 
@@ -76,9 +85,9 @@ int GetWindowTextA(int hwnd, char *buffer, int size)
 int FindWindowA(const char *className, const char *windowName)
 {
     Display *dpy = display();
-    Window root, parent, *children = NULL, found = 0;
+    Window *children, found = 0;
     unsigned int count, i;
-    if (!dpy || !windowName || !XQueryTree(dpy, DefaultRootWindow(dpy), &root, &parent, &children, &count)) {
+    if (!windowName || !(children = top_windows(dpy, &count))) {
         return 0;
     }
     for (i = 0; i < count && !found; i++) {
@@ -99,9 +108,7 @@ int FindWindowA(const char *className, const char *windowName)
             XFree(name);
         }
     }
-    if (children) {
-        XFree(children);
-    }
+    XFree(children);
     return (int)found;
 }
 
