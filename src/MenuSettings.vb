@@ -65,6 +65,7 @@ Module MenuSettings
         rect, Color.LightSlateGray, Color.Lavender, _
         Drawing2D.LinearGradientMode.Horizontal)
         e.Graphics.FillRectangle(GradientStyle, 0, e.Bounds.Top, 25, e.Bounds.Height)
+        GradientStyle.Dispose()
 
 
         If m_BitMap Is Nothing Then
@@ -127,7 +128,9 @@ Module MenuSettings
             If Not m_BitMap Is Nothing Then
 
                 ' The selected icon gets a gray drop shadow from GetRaisedImage.
-                e.Graphics.DrawImageUnscaled(GetRaisedImage(m_BitMap), e.Bounds.Left + 4, e.Bounds.Top + 3)
+                Dim RaisedImage As Image = GetRaisedImage(m_BitMap)
+                e.Graphics.DrawImageUnscaled(RaisedImage, e.Bounds.Left + 4, e.Bounds.Top + 3)
+                RaisedImage.Dispose()
                 e.Graphics.DrawString(MI.Text, aFont, New System.Drawing.SolidBrush(TextColor), RecF.Left, RecF.Top + 1, TextFormat)
                 If MI.ShowShortcut = True Then
                     If MI.Text = "&Maximize" Then
@@ -315,6 +318,8 @@ Module MenuSettings
 
         Dim g As Graphics = Graphics.FromImage(objNewBitmap)
         g.DrawImage(image, 0, 0)
+        g.Dispose()
+        objBitmap.Dispose()
 
         Return objNewBitmap
 

@@ -10,7 +10,8 @@ Module OpenFile
         Execute.StartInfo.UseShellExecute = True
         Execute.StartInfo.RedirectStandardOutput = False
         Execute.StartInfo.WorkingDirectory = FileDirectory
-        Return Execute.Start()
+        ExecuteFile = Execute.Start()
+        Execute.Dispose()
     End Function
     Public Function ExecuteFile(ByVal FileName As String, ByVal FileDirectory As String, ByVal Arguments As String) As Boolean
 
@@ -21,7 +22,8 @@ Module OpenFile
         Execute.StartInfo.WorkingDirectory = FileDirectory
         ' Arguments are passed as one string, so any quoting is up to the caller.
         Execute.StartInfo.Arguments = Arguments
-        Return Execute.Start()
+        ExecuteFile = Execute.Start()
+        Execute.Dispose()
     End Function
 
 End Module

@@ -138,25 +138,25 @@ ErrorHandle:
 
         Select Case lngRoot
             Case RegistryRoots.HKEY_CLASSES_ROOT
-                Registry.ClassesRoot.DeleteValue(SubKey, True)
+                Registry.ClassesRoot.DeleteSubKey(SubKey, True)
                 Return True
             Case RegistryRoots.HKEY_CURRENT_CONFIG
-                Registry.CurrentConfig.DeleteValue(SubKey, True)
+                Registry.CurrentConfig.DeleteSubKey(SubKey, True)
                 Return True
             Case RegistryRoots.HKEY_CURRENT_USER
-                Registry.CurrentUser.DeleteValue(SubKey, True)
+                Registry.CurrentUser.DeleteSubKey(SubKey, True)
                 Return True
             Case RegistryRoots.HKEY_DYNDATA
-                Registry.DynData.DeleteValue(SubKey, True)
+                Registry.DynData.DeleteSubKey(SubKey, True)
                 Return True
             Case RegistryRoots.HKEY_LOCAL_MACHINE
-                Registry.LocalMachine.DeleteValue(SubKey, True)
+                Registry.LocalMachine.DeleteSubKey(SubKey, True)
                 Return True
             Case RegistryRoots.HKEY_PERFORMANCE_DATA
-                Registry.PerformanceData.DeleteValue(SubKey, True)
+                Registry.PerformanceData.DeleteSubKey(SubKey, True)
                 Return True
             Case RegistryRoots.HKEY_USERS
-                Registry.Users.DeleteValue(SubKey, True)
+                Registry.Users.DeleteSubKey(SubKey, True)
                 Return True
         End Select
 ErrorHandle:
@@ -171,32 +171,32 @@ ErrorHandle:
 
         Select Case lngRoot
             Case RegistryRoots.HKEY_CLASSES_ROOT
-                Registry.ClassesRoot.OpenSubKey(SubKey, True)
-                Registry.ClassesRoot.DeleteValue(KeyValueName, True)
+                RegKey = Registry.ClassesRoot.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
             Case RegistryRoots.HKEY_CURRENT_CONFIG
-                Registry.CurrentConfig.OpenSubKey(SubKey, True)
-                Registry.CurrentConfig.DeleteValue(KeyValueName, True)
+                RegKey = Registry.CurrentConfig.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
             Case RegistryRoots.HKEY_CURRENT_USER
-                Registry.CurrentUser.OpenSubKey(SubKey, True)
-                Registry.CurrentUser.DeleteValue(KeyValueName, True)
+                RegKey = Registry.CurrentUser.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
             Case RegistryRoots.HKEY_DYNDATA
-                Registry.DynData.OpenSubKey(SubKey, True)
-                Registry.DynData.DeleteValue(KeyValueName, True)
+                RegKey = Registry.DynData.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
             Case RegistryRoots.HKEY_LOCAL_MACHINE
-                Registry.LocalMachine.OpenSubKey(SubKey, True)
-                Registry.LocalMachine.DeleteValue(KeyValueName, True)
+                RegKey = Registry.LocalMachine.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
             Case RegistryRoots.HKEY_PERFORMANCE_DATA
-                Registry.PerformanceData.OpenSubKey(SubKey, True)
-                Registry.PerformanceData.DeleteValue(KeyValueName, True)
+                RegKey = Registry.PerformanceData.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
             Case RegistryRoots.HKEY_USERS
-                Registry.Users.OpenSubKey(SubKey, True)
-                Registry.Users.DeleteValue(KeyValueName, True)
+                RegKey = Registry.Users.OpenSubKey(SubKey, True)
+                RegKey.DeleteValue(KeyValueName, True)
                 Return True
         End Select
 ErrorHandle:

@@ -33,7 +33,7 @@ Public Class clsWindowControl
     Public Function FindWindowByName(ByVal WindowName As String) As String
         ' *** DESCRIPTION:   Returns a window title given partial string
 
-        ' This will search all open windows and return all with the passed string in the title
+        ' This will search the open windows and return the first with the passed string in the title
         gChileEnumContinue = True   'Initialize global variable controlling search state
         ' Shared fields carry the term into the Shared callback and the result back out, so two
         ' searches must not run at the same time.
@@ -54,8 +54,9 @@ Public Class clsWindowControl
         ' Case-insensitive substring test. InStr gives the match position, and any nonzero
         ' position counts as True. An empty search term matches every window.
         If InStr(1, Trim(LCase(WindowText)), Trim(LCase(gvWindowName))) Then
-            gvWindowName = WindowText
-            'match found
+            gvWindowName = Left(WindowText, Length)
+            'match found, stop the search
+            gChileEnumContinue = False
             enumAllWindows = gChileEnumContinue
         Else
             'no match, enumerate further

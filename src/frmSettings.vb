@@ -47,14 +47,17 @@ Public Class frmSettings
 	End Sub
 
 	''' <summary>
-	''' Writes under HKEY_LOCAL_MACHINE usually need administrator rights, and any error here is
-	''' swallowed by On Error Resume Next.
+	''' Writes under HKEY_LOCAL_MACHINE usually need administrator rights. When the Options key
+	''' cannot be created or opened for writing, a message says so and nothing is saved.
 	''' </summary>
 	Private Sub ApplyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ApplyButton.Click
 		On Error Resume Next
 		' The Options key is created first so the values below have somewhere to go on the first
 		' save.
-		RegEdit.CreateKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options")
+		If RegEdit.CreateKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options") = False Then
+			MsgBox("The Settings Could Not Be Saved To The Registry.", MsgBoxStyle.Critical, "SOF2 Minimizer - Settings Not Saved")
+			Exit Sub
+		End If
 		' CheckState.Checked has the value 1, which is what Load compares against "1". Unchecked
 		' stores 0.
 		RegEdit.CreateValue(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Yes-No", chkAlternativeLaunch.CheckState)
@@ -86,7 +89,10 @@ Public Class frmSettings
 
     Private Sub OkButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         On Error Resume Next
-        RegEdit.CreateKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options")
+        If RegEdit.CreateKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options") = False Then
+            MsgBox("The Settings Could Not Be Saved To The Registry.", MsgBoxStyle.Critical, "SOF2 Minimizer - Settings Not Saved")
+            Exit Sub
+        End If
         RegEdit.CreateValue(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Yes-No", chkAlternativeLaunch.CheckState)
         RegEdit.CreateValue(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Location", txtAlternativeLocation.Text)
         RegEdit.CreateValue(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Opt-Command", chkLaunchCommand.CheckState)
@@ -188,7 +194,7 @@ Public Class frmSettings
 		' The dialog is shared with DialogButton2, which sets a different filter, so the filter is
 		' set on every use.
 		OpenFileDialog.Filter = "Applications Files|*.exe;*.bat;*.com|All Files (*.*)|*.*"
-		OpenFileDialog.ShowDialog()
+		If OpenFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
 		If OpenFileDialog.FileName = "" Then Exit Sub
 		txtAlternativeLocation.Text = OpenFileDialog.FileName
 	End Sub
@@ -200,7 +206,7 @@ Public Class frmSettings
     Private Sub DialogButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DialogButton2.Click
         On Error Resume Next
         OpenFileDialog.Filter = "Ventrilo.exe|Ventrilo.exe"
-        OpenFileDialog.ShowDialog()
+        If OpenFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         If OpenFileDialog.FileName = "" Then Exit Sub
         txtVentriloPath.Text = OpenFileDialog.FileName
     End Sub

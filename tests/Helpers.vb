@@ -92,12 +92,12 @@ Module Helpers
         End Try
     End Sub
 
-    ''' <summary>Does the action and closes each message box that it shows; gives their captions.</summary>
-    Function MessageBoxes(ByVal Action As Action) As List(Of String)
+    ''' <summary>Does the action and cancels each dialog box that it shows; gives their captions.</summary>
+    Function Dialogs(ByVal Action As Action) As List(Of String)
         Dim Captions As New List(Of String)
         Using Closer As New Timer With {.Interval = 100}
             AddHandler Closer.Tick, Sub()
-                                        For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                        For Each Box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
                                             Captions.Add(Box.Text)
                                             Box.Close()
                                         Next

@@ -42,6 +42,6 @@ Public Class LaunchTests
         Next
         Assert.Empty(Started(Folder, 3000))
 
-        Assert.Equal({"SOF2 Minimizer - Missing Path"}, MessageBoxes(Sub() Program.mnuLaunchVentrilo.PerformClick()))
+        Assert.Equal({"SOF2 Minimizer - Missing Path"}, Dialogs(Sub() Program.mnuLaunchVentrilo.PerformClick()))
     End Sub
 End Class

@@ -84,11 +84,38 @@ Public Class SettingsTests
         Registry.LocalMachine.OpenSubKey(Options, True).DeleteValue("Minimize Shortcut")
         Settings.cboMaximize.Text = ""
         Settings.cboMinimize.Text = ""
-        Dim Boxes As List(Of String) = MessageBoxes(Sub() Settings.OkButton.PerformClick())
+        Dim Boxes As List(Of String) = Dialogs(Sub() Settings.OkButton.PerformClick())
         Assert.Equal({"Duplicated Shortcut Key"}, Boxes)
         Assert.Null(Saved("Maximize Shortcut"))
         Assert.Null(Saved("Minimize Shortcut"))
         Assert.False(Settings.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub ASaveThatTheRegistryRefusesIsReportedAndOkStaysOpen()
+        ' A file where the key's folder would be refuses the key, as HKEY_LOCAL_MACHINE does
+        ' without administrator rights.
+        ClearRegistry()
+        Dim Blocker As String = IO.Path.Combine(Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH"), "LocalMachine", "software", "sof2 minimizer")
+        IO.File.WriteAllText(Blocker, "")
+        Try
+            Assert.Equal({"SOF2 Minimizer - Settings Not Saved"}, Dialogs(Sub() Settings.ApplyButton.PerformClick()))
+            Assert.Equal({"SOF2 Minimizer - Settings Not Saved"}, Dialogs(Sub() Settings.OkButton.PerformClick()))
+            Assert.False(Settings.IsDisposed)
+        Finally
+            IO.File.Delete(Blocker)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CancelledBrowsingLeavesThePathsAsTheyWere()
+        ' The dialog still holds the name picked with the other "..." button.
+        Settings.chkAlternativeLaunch.Checked = True
+        Settings.OpenFileDialog.FileName = "/games/picked.exe"
+        Dialogs(Sub() Settings.DialogButton.PerformClick())
+        Assert.Equal("/games/alt.exe", Settings.txtAlternativeLocation.Text)
+        Dialogs(Sub() Settings.DialogButton2.PerformClick())
+        Assert.Equal("/games/Ventrilo.exe", Settings.txtVentriloPath.Text)
     End Sub
 
     <Fact>

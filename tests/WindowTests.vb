@@ -17,6 +17,12 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub FindWindowByNameGivesTheWholeTitle()
+        OpenWindow("Ventrilo - Server")
+        Assert.Equal("Ventrilo - Server", New clsWindowControl().FindWindowByName("ventrilo"))
+    End Sub
+
+    <Fact>
     Public Sub HotkeysMinimizeAndMaximizeTheGameWindow()
         Save("Minimize Shortcut", "Ctrl + Z")
         Save("Maximize Shortcut", "Shift + Z")
