@@ -10,6 +10,8 @@ Partial Class frmMain
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            ' Mono's NotifyIcon does not join the container that it is given.
+            SystemTrayIcon.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub
@@ -24,7 +26,7 @@ Partial Class frmMain
     Friend WithEvents mnuBar4 As System.Windows.Forms.MenuItem
     Friend WithEvents mnuLaunchVentrilo As System.Windows.Forms.MenuItem
     Friend WithEvents mnuBar3 As System.Windows.Forms.MenuItem
-    Friend WithEvents SystemTrayIcon As NotifyIconSystem.Windows.Forms.NotifyIcon
+    Friend WithEvents SystemTrayIcon As System.Windows.Forms.NotifyIcon
     Friend WithEvents KeyCheck As System.Windows.Forms.Timer
     Friend WithEvents mnuAbout As System.Windows.Forms.MenuItem
     Friend WithEvents TrayContextMenu As System.Windows.Forms.ContextMenu
@@ -49,7 +51,7 @@ Partial Class frmMain
         Me.mnuExit = New System.Windows.Forms.MenuItem
         Me.MenuImageList = New System.Windows.Forms.ImageList(Me.components)
         Me.KeyCheck = New System.Windows.Forms.Timer(Me.components)
-        Me.SystemTrayIcon = New NotifyIconSystem.Windows.Forms.NotifyIcon(Me.components)
+        Me.SystemTrayIcon = New System.Windows.Forms.NotifyIcon(Me.components)
 
         Me.TrayContextMenu.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuLaunchSOF, Me.mnuBar1, Me.mnuLaunchVentrilo, Me.mnuBar2, Me.mnuMaximize, Me.mnuMinimize, Me.mnuBar3, Me.mnuSettings, Me.mnuBar4, Me.mnuAbout, Me.mnuExit})
 

@@ -1,9 +1,6 @@
 Option Strict On
 Option Explicit On
 
-Imports SOF2_Minimizer.NotifyIconSystem.Windows.Forms
-Imports System.Runtime.InteropServices
-
 ''' <summary>
 ''' Hidden main form that owns the tray icon, its owner-drawn menu and the hotkey polling timer.
 ''' </summary>
