@@ -41,23 +41,23 @@ Public Class frmMain
         ' MenuImageList.
         Select Case SelectedItem.Text
             Case "&Launch SOF 2"
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), MenuImageList.Images.Item(0))
+                MenuSettings.DrawMenuItems(e, SelectedItem, MenuImageList.Images.Item(0))
             Case "&Launch Ventrilo"
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), MenuImageList.Images.Item(1))
+                MenuSettings.DrawMenuItems(e, SelectedItem, MenuImageList.Images.Item(1))
             Case "&Maximize"
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), Nothing)
+                MenuSettings.DrawMenuItems(e, SelectedItem, Nothing)
             Case "&Minimize"
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), Nothing)
+                MenuSettings.DrawMenuItems(e, SelectedItem, Nothing)
             Case "&Settings..."
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), MenuImageList.Images(2))
+                MenuSettings.DrawMenuItems(e, SelectedItem, MenuImageList.Images(2))
             Case "&About..."
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), MenuImageList.Images(3))
+                MenuSettings.DrawMenuItems(e, SelectedItem, MenuImageList.Images(3))
             Case "&Exit"
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), MenuImageList.Images(4))
+                MenuSettings.DrawMenuItems(e, SelectedItem, MenuImageList.Images(4))
             Case "-"
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), Nothing)
+                MenuSettings.DrawMenuItems(e, SelectedItem, Nothing)
             Case Else
-                MenuSettings.DrawMenuItems(e, DirectCast(sender, MenuItem), Nothing)
+                MenuSettings.DrawMenuItems(e, SelectedItem, Nothing)
         End Select
     End Sub
 
@@ -66,43 +66,43 @@ Public Class frmMain
         Dim SelectedItem As MenuItem = DirectCast(sender, MenuItem)
         ' Every item has OwnerDraw set, so each one must be measured here as well as drawn
         ' above.
-        MenuSettings.MeasureMenuItems(e, DirectCast(sender, MenuItem))
+        MenuSettings.MeasureMenuItems(e, SelectedItem)
     End Sub
 
     Private Sub mnuLaunchSOF_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuLaunchSOF.Click
         On Error Resume Next
 
         Dim SOF2Path As String
-        Dim Altyn As String
-        Dim AlsP As String
-        Dim Path As String
-        Dim command As String
+        Dim AltYesNo As String
+        Dim AltLocation As String
+        Dim OptCommand As String
+        Dim CommandLine As String
 
         SOF2Path = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\Activision\Soldier of Fortune II - Double Helix", "InstallPath")
-        Path = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Opt-Command")
-        command = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Command Line")
-        Altyn = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Yes-No")
-        AlsP = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Location")
+        OptCommand = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Opt-Command")
+        CommandLine = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Command Line")
+        AltYesNo = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Yes-No")
+        AltLocation = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Location")
 
         ' Both settings are read as the strings "0" or "1". Any other value, including a
         ' missing entry, launches nothing.
-        Select Case Altyn
+        Select Case AltYesNo
             Case "0"
-                Select Case Path
+                Select Case OptCommand
                     Case "0"
                         ' The game executable is expected directly under InstallPath, and
                         ' InstallPath is also passed as the second argument.
                         OpenFile.ExecuteFile(SOF2Path & "\SoF2MP.exe", SOF2Path)
                     Case "1"
                         ' The stored command line is passed only when Opt-Command is "1".
-                        OpenFile.ExecuteFile(SOF2Path & "\SoF2MP.exe", SOF2Path, command)
+                        OpenFile.ExecuteFile(SOF2Path & "\SoF2MP.exe", SOF2Path, CommandLine)
                 End Select
             Case "1"
-                Select Case Path
+                Select Case OptCommand
                     Case "0"
-                        OpenFile.ExecuteFile(AlsP, IO.Path.GetDirectoryName(AlsP))
+                        OpenFile.ExecuteFile(AltLocation, IO.Path.GetDirectoryName(AltLocation))
                     Case "1"
-                        OpenFile.ExecuteFile(AlsP, IO.Path.GetDirectoryName(AlsP), command)
+                        OpenFile.ExecuteFile(AltLocation, IO.Path.GetDirectoryName(AltLocation), CommandLine)
                     Case Else
                         Return
                 End Select
@@ -186,21 +186,18 @@ Public Class frmMain
     ''' tick.
     ''' </summary>
     Private Sub KeyCheck_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles KeyCheck.Tick
-        Dim Minimize As Boolean = True
         On Error Resume Next
 
         Dim WinControl As clsWindowControl = New clsWindowControl
         Dim Window As String = WinControl.FindWindowByName("SoF2 MP")
 
-        ' Minimize holds True. If both keys report pressed in one tick, the window is
-        ' minimized and then maximized, so maximize wins.
-        If clsCheckKeyPress.FindKey("Minimize") = Minimize Then
-            On Error Resume Next
+        ' If both keys report pressed in one tick, the window is minimized and then maximized,
+        ' so maximize wins.
+        If clsCheckKeyPress.FindKey("Minimize") Then
             WinControl.WindowControl(Window, SW_MINIMIZE)
         End If
 
-        If clsCheckKeyPress.FindKey("Maximize") = Minimize Then
-            On Error Resume Next
+        If clsCheckKeyPress.FindKey("Maximize") Then
             WinControl.WindowControl(Window, SW_MAXIMIZE)
         End If
     End Sub
