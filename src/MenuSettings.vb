@@ -12,14 +12,10 @@ Module MenuSettings
     Private Dim TextFormat As New StringFormat
     Private Dim TextColor As Color = SystemColors.MenuText
     Private Dim Selected As Boolean = False
-    Private Dim Mi As MenuItem
-    Private Dim nPen As New Pen(Color.Gray)
-    Private Dim nPen2 As New Pen(Color.White)
-    Private Dim nPen3 As New Pen(Color.Black)
-    Private Dim iImage As Integer
+    Private Dim GrayPen As New Pen(Color.Gray)
+    Private Dim WhitePen As New Pen(Color.White)
+    Private Dim BlackPen As New Pen(Color.Black)
     Private Dim TextSize As Size
-    Private Dim objMeasure As Graphics
-    Private Dim Size As Size
     Private Dim GradientStyle As Brush
     Private Dim Maximize_Shortcut As String
     Private Dim Minimize_Shortcut As String
@@ -37,11 +33,11 @@ Module MenuSettings
 
         ' Text starts 30 px in, clear of the 25 px gradient bar. Only RecF.Left and RecF.Top are
         ' used below.
-        Dim str As Single = e.Bounds.Left + 30
+        Dim sLeft As Single = e.Bounds.Left + 30
         Dim [sTop] As Single = e.Bounds.Top + 4
         Dim sRight As Single = e.Bounds.Right
-        Dim b As Single = e.Bounds.Bottom - 2
-        Dim RecF As New RectangleF(str, [sTop], sRight, b)
+        Dim sBottom As Single = e.Bounds.Bottom - 2
+        Dim RecF As New RectangleF(sLeft, [sTop], sRight, sBottom)
 
         ' Read on every paint, so the labels always show the currently saved shortcut settings.
         Maximize_Shortcut = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Maximize Shortcut")
@@ -56,7 +52,6 @@ Module MenuSettings
         e.Graphics.FillRectangle(System.Drawing.SystemBrushes.Menu, e.Bounds)
 
         Dim rect As New RectangleF(e.Bounds.Left, e.Bounds.Top, 25, e.Bounds.Height)
-        Dim LineBackGround As Brush = Brushes.LightGray
 
 
         ' Side bar is 25 px wide, shading from LightSlateGray on the left to Lavender on the
@@ -73,8 +68,8 @@ Module MenuSettings
             ' "-" marks a separator. A gray line with a white line one pixel below gives an etched
             ' look. Both start at x = 25 so the bar stays whole.
             If MI.Text = "-" Then
-                e.Graphics.DrawLine(nPen, 25, e.Bounds.Top + 4, e.Bounds.Width, e.Bounds.Top + 4)
-                e.Graphics.DrawLine(nPen2, 25, e.Bounds.Top + 5, e.Bounds.Width, e.Bounds.Top + 5)
+                e.Graphics.DrawLine(GrayPen, 25, e.Bounds.Top + 4, e.Bounds.Width, e.Bounds.Top + 4)
+                e.Graphics.DrawLine(WhitePen, 25, e.Bounds.Top + 5, e.Bounds.Width, e.Bounds.Top + 5)
             Else
                 e.Graphics.DrawString(MI.Text, aFont, New System.Drawing.SolidBrush(TextColor), RecF.Left, RecF.Top + 1, TextFormat)
 
@@ -123,7 +118,7 @@ Module MenuSettings
 
             ' The black border is inset by 1 px. Height - 1 keeps the bottom edge inside the
             ' bounds, because DrawRectangle covers width + 1 and height + 1 pixels.
-            e.Graphics.DrawRectangle(nPen3, e.Bounds.Left + 1, e.Bounds.Top, e.Bounds.Width - 2, e.Bounds.Height - 1)
+            e.Graphics.DrawRectangle(BlackPen, e.Bounds.Left + 1, e.Bounds.Top, e.Bounds.Width - 2, e.Bounds.Height - 1)
 
             If Not m_BitMap Is Nothing Then
 
@@ -166,7 +161,6 @@ Module MenuSettings
 
         On Error Resume Next
 
-        Dim ShortCut As Shortcut = MI.Shortcut
         If MI.Text = "-" Then
             ' Nine pixels fit the two separator lines drawn at top + 4 and top + 5.
             e.ItemHeight = 9
@@ -196,8 +190,7 @@ Module MenuSettings
         Maximize_Shortcut = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Maximize Shortcut")
         Minimize_Shortcut = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Minimize Shortcut")
 
-        ' A True Boolean converts to -1, which is nonzero, so the branch is taken.
-        If CType(Mi.ShowShortcut, Int32) Then
+        If Mi.ShowShortcut Then
             Dim OriginalSize As System.Drawing.Size = e.Graphics.MeasureString(Mi.Text, aFont).ToSize
             Dim ShortCutSize As System.Drawing.Size
             If Mi.Text = "&Maximize" Then
@@ -229,7 +222,7 @@ Module MenuSettings
 
         ' Or evaluates both sides. The branch runs if ShowShortcut is set or the item has any
         ' Shortcut other than None.
-        If MI.ShowShortcut Or MI.Shortcut <> Nothing Then
+        If MI.ShowShortcut Or MI.Shortcut <> System.Windows.Forms.Shortcut.None Then
 
             Dim TextSize As System.Drawing.Size
             If MI.Text = "&Maximize" Then
@@ -283,7 +276,6 @@ Module MenuSettings
         Dim lngB As Integer
         Dim X As Integer
         Dim Y As Integer
-        Dim Color As System.Drawing.Color
 
         For X = 0 To iImage.Width - 1
             For Y = 0 To iImage.Height - 1
