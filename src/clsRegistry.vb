@@ -98,32 +98,31 @@ ErrorHandle:
         Select Case lngRoot
             Case RegistryRoots.HKEY_CLASSES_ROOT
                 RegKey = Registry.ClassesRoot.OpenSubKey(SubKey, True)
-                ' CObj keeps the value a String, so it is stored as a string-type registry value.
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
             Case RegistryRoots.HKEY_CURRENT_CONFIG
                 RegKey = Registry.CurrentConfig.OpenSubKey(SubKey, True)
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
             Case RegistryRoots.HKEY_CURRENT_USER
                 RegKey = Registry.CurrentUser.OpenSubKey(SubKey, True)
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
             Case RegistryRoots.HKEY_DYNDATA
                 RegKey = Registry.DynData.OpenSubKey(SubKey, True)
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
             Case RegistryRoots.HKEY_LOCAL_MACHINE
                 RegKey = Registry.LocalMachine.OpenSubKey(SubKey, True)
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
             Case RegistryRoots.HKEY_PERFORMANCE_DATA
                 RegKey = Registry.PerformanceData.OpenSubKey(SubKey, True)
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
             Case RegistryRoots.HKEY_USERS
                 RegKey = Registry.Users.OpenSubKey(SubKey, True)
-                RegKey.SetValue(KeyValueName, CObj(KeyValue))
+                RegKey.SetValue(KeyValueName, KeyValue)
                 Return True
         End Select
 ErrorHandle:

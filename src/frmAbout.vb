@@ -18,9 +18,8 @@ Partial Public Class frmAbout
     Private Sub lnklblSite_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnklblSite.LinkClicked
         On Error Resume Next
         Dim weblink As String = "www.clansite.example"
-        Dim rp As Process = New Process
         ' Starting a web address opens it in the default browser. Resume Next drops any error, for
         ' example when no browser is registered.
-        rp.Start(weblink)
+        Process.Start(weblink)
     End Sub
 End Class

@@ -31,9 +31,8 @@ Public Class frmSettings
 	End Sub
 
 	Private Sub chkAlternativeLaunch_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkAlternativeLaunch.CheckedChanged
-		Const boolcheck As Boolean = True
 		On Error Resume Next
-		If chkAlternativeLaunch.Checked = boolcheck Then
+		If chkAlternativeLaunch.Checked Then
 			lblAlternativeLocation.Enabled = True
 			txtAlternativeLocation.Enabled = True
 			txtAlternativeLocation.Text = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Alt-Location")
@@ -174,9 +173,8 @@ Public Class frmSettings
     End Sub
 
     Private Sub chkLaunchCommand_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLaunchCommand.CheckedChanged
-        Const boolcheck As Boolean = True
         On Error Resume Next
-        If chkLaunchCommand.Checked = boolcheck Then
+        If chkLaunchCommand.Checked Then
             lblCommand.Enabled = True
             txtCommandLine.Enabled = True
             txtCommandLine.Text = RegEdit.ViewKey(clsRegistry.RegistryRoots.HKEY_LOCAL_MACHINE, "SOFTWARE\SOF2 Minimizer\Options", "Command Line")
